@@ -306,7 +306,7 @@ Public Class mFrmMT5032
 			'ヘッダーパラーメーター設定実行
 			.CntHP.mcntHP_Init()
 			.CntHP.mcntHP_NAME(0) = gHeaderTitle
-			.CntHP.mcntHP_NAME(1) = gstrName
+			.CntHP.mcntHP_NAME(1) = gstrIni名称
 			.CntHP.mcntHP_NAME(2) = gstrVER
 			' パラメーター表示欄で使用する配列にセット
 			.CntHP.mcntHP_NAME(3) = "店舗番号:"

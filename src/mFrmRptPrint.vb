@@ -1,0 +1,4 @@
+' SKELETON - to be written
+Public Class mFrmRptPrint
+    Inherits Form
+End Class
