@@ -1,0 +1,7 @@
+#!/usr/bin/env bash
+# Stand-in for the store's printer: CUPS with the cups-pdf queue "PDF" as the default printer;
+# each job lands as a PDF in ~/PDF/.
+pgrep -x cupsd >/dev/null || cupsd
+for i in $(seq 20); do lpstat -r 2>/dev/null | grep -q "is running" && break; sleep 0.5; done
+lpstat -p PDF >/dev/null 2>&1 || lpadmin -p PDF -E -v cups-pdf:/ -m lsb/usr/cups-pdf/CUPS-PDF_opt.ppd
+lpoptions -d PDF >/dev/null
