@@ -264,6 +264,9 @@ Public Class mFrmMT5032
 	''' </summary>
 	Private Sub FrmMT5032_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
 
+		' Mono raises Shown even for a form closed during Load.
+		If gFrmプリント範囲 Is Nothing Then Exit Sub
+
 		With gFrmプリント範囲
 			AddHandler .Frmプリント範囲_ShownGo, AddressOf gFrmプリント範囲_ShownGo
 			AddHandler .Frmプリント範囲_Disp_New_Go, AddressOf gFrmプリント範囲_Disp_New_Go
@@ -429,6 +432,8 @@ Public Class mFrmMT5032
 
 		End With
 
+		' Mono does not close a disabled form.
+		Me.Enabled = True
 		Me.Close()
 
 	End Sub
@@ -475,7 +480,7 @@ Public Class mFrmMT5032
 
 				XmlReader.Close()
 
-
+				Me.Enabled = True
 				Me.Close()
 
 			End Try

@@ -32,13 +32,11 @@ Public Module ProgramDriver
                     If idleTicks > 20 Then timer.Stop() : CloseAll()
                     Return
                 End If
-                Console.WriteLine("step " & queue.Count & " " & String.Join(",", Application.OpenForms.Cast(Of Form).Select(Function(f) f.Name)))
                 Dim stepNow As Action = queue.Dequeue()
                 Try
                     stepNow()
                 Catch ex As Exception
                     If failure Is Nothing Then failure = ex
-                    Console.WriteLine(ex.ToString())
                     CloseAll()
                 End Try
             End Sub
@@ -79,6 +77,12 @@ Public Module ProgramDriver
         gdtbTenpo = New DataTable
         gdtbSiire = New DataTable
     End Sub
+
+    ''' <summary>The text of a message box (Mono draws it, so it is no control's text).</summary>
+    Public Function MessageText(ByVal box As Form) As String
+        Dim fld = box.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        Return If(fld Is Nothing, box.Text, CStr(fld.GetValue(box)))
+    End Function
 
     ''' <summary>A function key as a click on the screen's key panel.</summary>
     Public Sub PressKey(ByVal intKey As Integer)
