@@ -2409,7 +2409,7 @@ Public Class mFrmMT5032
 				gFrmプリント範囲.txt商品From.Text = Format(.lngOutJAN, "#0")
 
 				gFrmプリント範囲.txt商品From.Focus()
-				Me.SelectNextControl(gFrmプリント範囲.ActiveControl, True, True, True, True)
+				gFrmプリント範囲.SelectNextControl(gFrmプリント範囲.ActiveControl, True, True, True, True)
 
 			End If
 
