@@ -1090,6 +1090,9 @@ Public Class mFrmMT5032
 						.gPara基本(3).blnWhereFlag = True       '店舗
 						.gPara基本(3).lngFrom = intTENPOFrom
 						.gPara基本(3).lngTo = intTENPOTo
+						If (gudt項目Data(1).mintFlag = 10) Or (gudt項目Data(1).mintFlag = 11) Then
+							sub店舗_範囲_To_集計(gFrmモニター明細)
+						End If
 
 						.gPara基本(10).blnWhereFlag = True       '商品コード
 						.gPara基本(10).lngFrom = lngSYOHNFrom
@@ -1144,6 +1147,9 @@ Public Class mFrmMT5032
 						.gPara基本(3).blnWhereFlag = True       '店舗
 						.gPara基本(3).lngFrom = intTENPOFrom
 						.gPara基本(3).lngTo = intTENPOTo
+						If (gudt項目Data(1).mintFlag = 10) Or (gudt項目Data(1).mintFlag = 11) Then
+							sub店舗_範囲_To_集計(gFrmモニター明細)
+						End If
 
 						.gPara基本(10).blnWhereFlag = True       '商品コード
 						.gPara基本(10).lngFrom = lngSYOHNFrom
@@ -1202,6 +1208,9 @@ Public Class mFrmMT5032
 							.gPara基本(3).blnWhereFlag = True       '店舗
 							.gPara基本(3).lngFrom = intTENPOFrom
 							.gPara基本(3).lngTo = intTENPOTo
+							If (gudt項目Data(1).mintFlag = 10) Or (gudt項目Data(1).mintFlag = 11) Then
+								sub店舗_範囲_To_集計(gFrmモニター明細)
+							End If
 
 							.gPara基本(10).blnWhereFlag = True       '商品コード
 							.gPara基本(10).lngFrom = lngSYOHNFrom
@@ -2435,7 +2444,7 @@ Public Class mFrmMT5032
 			If gudt項目Data(1).mintFlag <> 0 Then
 				' Flag 10 or 11 means a pick list instead of a From/To range.
 				If (gudt項目Data(1).mintFlag = 10) Or (gudt項目Data(1).mintFlag = 11) Then
-					sub店舗_範囲_To_集計()
+					sub店舗_範囲_To_集計(gFrm集計明細)
 				Else
 					' The 99999 setting allows any store range, and 0 to 99999 or more sets no
 					' store filter. Any other setting pins the filter to the processing store.
@@ -2722,11 +2731,11 @@ Public Class mFrmMT5032
 	End Sub
 
 	''' <summary>
-	''' Builds a compact array of the selected store codes, in pick-list order, and
-	''' mintTENPO_Free_MAX holds their count. With nothing selected, the array is empty and the
+	''' Builds a compact array of the selected store codes, in pick-list order, for the summary
+	''' or the slip-detail dialog, and mintTENPO_Free_MAX holds their count. With nothing selected, the array is empty and the
 	''' count is 0, but the where flag is still set.
 	''' </summary>
-	Private Sub sub店舗_範囲_To_集計()
+	Private Sub sub店舗_範囲_To_集計(ByVal frm集計 As Frm集計Base)
 
 
 		Dim intMaxCnt As Integer
@@ -2735,7 +2744,7 @@ Public Class mFrmMT5032
 
 		intMaxCnt = gFrmプリント範囲.gFrm店舗選択.mintTenpo_Max
 		intCNO = -1
-		With gFrm集計明細
+		With frm集計
 
 			.gPara基本(3).blnWhereFlag = True       '店舗コード
 

@@ -37,7 +37,7 @@ Public Class DefinitionFileTests
         Try
             RunProgram(
                 Sub()
-                    Dim box As Form = Application.OpenForms.Cast(Of Form).Last()
+                    Dim box As Form = TopForm()
                     strShown = MessageText(box)
                     Assert.That(gFrmプリント範囲.Visible, [Is].False)
                     box.Close()

@@ -2,10 +2,13 @@ Imports System.IO
 
 ''' <summary>
 ''' Starts MT5032 in this process the way its own start does (My.Application's main form) and
-''' plays the given steps on the UI thread, one per timer tick, while its screens are up. A step
-''' that opens a modal screen returns only when that screen closes; the next steps run inside it.
+''' plays the given steps on the UI thread, one at a time from a timer, while its screens are up.
+''' A step that opens a modal screen returns only when that screen closes; the next steps run
+''' inside it. A step that begins with WaitUntil waits for the screen it needs.
 ''' </summary>
 Public Module ProgramDriver
+
+    Private Const C_WaitTicks As Integer = 60
 
     Public ReadOnly Property AplPath As String
         Get
@@ -21,32 +24,59 @@ Public Module ProgramDriver
 
     Public Sub RunProgram(ParamArray steps() As Action)
         ResetGlobals()
-        Dim queue As New Queue(Of Action)(steps)
+        Dim queue As New List(Of Action)(steps)
         Dim failure As Exception = Nothing
-        Dim idleTicks As Integer = 0
+        Dim blnRunning As Boolean = False
+        Dim waitTicks As Integer = 0
         Dim timer As New Timer With {.Interval = 300}
+        Dim poster As New Control
         AddHandler timer.Tick,
             Sub()
-                If queue.Count = 0 OrElse failure IsNot Nothing Then
-                    idleTicks += 1
-                    If idleTicks > 20 Then timer.Stop() : CloseAll()
-                    Return
-                End If
-                Dim stepNow As Action = queue.Dequeue()
-                Try
-                    stepNow()
-                Catch ex As Exception
-                    If failure Is Nothing Then failure = ex
-                    CloseAll()
-                End Try
+                waitTicks += 1
+                If waitTicks > C_WaitTicks Then timer.Stop() : CloseAll() : Return
+                If blnRunning OrElse queue.Count = 0 OrElse failure IsNot Nothing Then Return
+                ' Posted, so that the timer (which Mono does not re-enter) ticks on inside a screen the step opens.
+                blnRunning = True    'until the posted step starts
+                poster.BeginInvoke(New MethodInvoker(
+                    Sub()
+                        blnRunning = False
+                        Dim stepNow As Action = queue(0)
+                        Try
+                            queue.RemoveAt(0)
+                            stepNow()
+                            waitTicks = 0
+                        Catch ex As NotReadyException
+                            queue.Insert(0, stepNow)
+                        Catch ex As Exception
+                            If failure Is Nothing Then failure = ex
+                            CloseAll()
+                        End Try
+                    End Sub))
             End Sub
+        poster.CreateControl()
         timer.Start()
         Application.Run(MT5032.My.MyProject.Forms.mFrmMT5032)
         timer.Stop()
         If failure IsNot Nothing Then Throw New Exception("step failed: " & failure.Message, failure)
-        Assert.That(queue.Count, [Is].EqualTo(0), "the program ended before every step ran")
-        Assert.That(idleTicks, [Is].LessThanOrEqualTo(20), "the program was still open after the last step")
+        Assert.That(queue.Count, [Is].EqualTo(0), "the program ended before every step ran, or a step waited in vain")
+        Assert.That(waitTicks, [Is].LessThanOrEqualTo(C_WaitTicks), "the program was still open after the last step")
     End Sub
+
+    Private Class NotReadyException
+        Inherits Exception
+    End Class
+
+    ''' <summary>As a step's first line: the step waits for a later tick until blnReady holds.</summary>
+    Public Sub WaitUntil(ByVal blnReady As Boolean)
+        If Not blnReady Then Throw New NotReadyException
+    End Sub
+
+    ''' <summary>The last form opened, once it is up.</summary>
+    Public Function TopForm() As Form
+        Dim frm As Form = Application.OpenForms.Cast(Of Form).Last()
+        WaitUntil(frm.Visible)
+        Return frm
+    End Function
 
     Private Sub CloseAll()
         For Each frm As Form In Application.OpenForms.Cast(Of Form).Reverse().ToList()
@@ -84,7 +114,7 @@ Public Module ProgramDriver
         Return If(fld Is Nothing, box.Text, CStr(fld.GetValue(box)))
     End Function
 
-    ''' <summary>A function key as a click on the screen's key panel.</summary>
+    ''' <summary>A function key as a click on the print-range screen's key panel.</summary>
     Public Sub PressKey(ByVal intKey As Integer)
         gFrmプリント範囲.CntFP.cntFkey_Down_Chk(intKey)
     End Sub
