@@ -114,6 +114,12 @@ Public Module ProgramDriver
         Return If(fld Is Nothing, box.Text, CStr(fld.GetValue(box)))
     End Function
 
+    ''' <summary>A key pressed in ctl, as the message loop hands it on before the control sees it.</summary>
+    Public Sub SendKey(ByVal ctl As Control, ByVal key As Keys)
+        Dim msg As Message = Message.Create(ctl.Handle, &H100, New IntPtr(key), IntPtr.Zero)    'WM_KEYDOWN
+        ctl.PreProcessMessage(msg)
+    End Sub
+
     ''' <summary>A function key as a click on the print-range screen's key panel.</summary>
     Public Sub PressKey(ByVal intKey As Integer)
         gFrmプリント範囲.CntFP.cntFkey_Down_Chk(intKey)
