@@ -71,11 +71,9 @@ Public Module ProgramDriver
         If Not blnReady Then Throw New NotReadyException
     End Sub
 
-    ''' <summary>The last form opened, once it is up.</summary>
+    ''' <summary>The last form opened that is up.</summary>
     Public Function TopForm() As Form
-        Dim frm As Form = Application.OpenForms.Cast(Of Form).Last()
-        WaitUntil(frm.Visible)
-        Return frm
+        Return Application.OpenForms.Cast(Of Form).Last(Function(frm) frm.Visible)
     End Function
 
     Private Sub CloseAll()
