@@ -1,9 +1,9 @@
 Imports System.IO
 Imports System.Text
-Imports System.Threading
 
-<TestFixture, Apartment(ApartmentState.STA)>
+<TestFixture>
 Public Class DefinitionFileTests
+    Inherits ProgramTest
 
     Private ReadOnly Shift_JIS As Encoding = Encoding.GetEncoding("Shift_JIS")
 
@@ -17,7 +17,6 @@ Public Class DefinitionFileTests
 
     <Test>
     Public Sub AnEditedLabelInTheDefinitionFileShowsAtTheNextStart()
-        If File.Exists(DefinitionFile) Then File.Delete(DefinitionFile)
         RunProgram(Sub() PressKey(1))
         Dim strXml As String = File.ReadAllText(DefinitionFile, Shift_JIS)
         File.WriteAllText(DefinitionFile, strXml.Replace("店舗コード*:", "店番号*:"), Shift_JIS)
@@ -34,17 +33,13 @@ Public Class DefinitionFileTests
     Public Sub ADefinitionFileThatIsNotXmlShowsMessage90AndEnds()
         File.WriteAllText(DefinitionFile, "not a definition", Shift_JIS)
         Dim strShown As String = ""
-        Try
-            RunProgram(
-                Sub()
-                    Dim box As Form = TopForm()
-                    strShown = MessageText(box)
-                    Assert.That(gFrmプリント範囲.Visible, [Is].False)
-                    box.Close()
-                End Sub)
-        Finally
-            File.Delete(DefinitionFile)
-        End Try
+        RunProgram(
+            Sub()
+                Dim box As Form = TopForm()
+                strShown = MessageText(box)
+                Assert.That(gFrmプリント範囲.Visible, [Is].False)
+                box.Close()
+            End Sub)
         Assert.That(strShown, Does.Contain("画面定義ファイルが読めません。"))
         Assert.That(gFrmプリント範囲, [Is].Null, "the program ended")
     End Sub

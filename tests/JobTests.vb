@@ -1,8 +1,7 @@
-Imports System.Threading
-
 ''' <summary>F12 実行: the product history through the print-range screen, the aggregation dialogs and the history screen.</summary>
-<TestFixture, Apartment(ApartmentState.STA)>
+<TestFixture>
 Public Class JobTests
+    Inherits ProgramTest
 
     Public Const C_商品 As String = "4900000000011"
 
@@ -143,35 +142,31 @@ Public Class JobTests
         Dim enc As Text.Encoding = Text.Encoding.GetEncoding("Shift_JIS")
         Dim strXml As String = IO.File.ReadAllText(DefinitionFile, enc)
         IO.File.WriteAllText(DefinitionFile, strXml.Replace("店舗コード*:   ,0001,", "店舗コード*:   ,0010,"), enc)
-        Try
-            RunProgram(
-                Sub() gFrmプリント範囲.Controls.OfType(Of Button).Single().PerformClick(),
-                Sub()
-                    Dim frm As Form = TopForm()
-                    WaitUntil(TypeOf frm Is Frm店舗選択)
-                    Dim clb As CheckedListBox = frm.Controls.OfType(Of CheckedListBox).Single()
-                    clb.SetItemChecked(1, False)
-                    clb.SetItemChecked(2, False)
-                    frm.AcceptButton.PerformClick()
-                End Sub,
-                Sub()
-                    WaitUntil(TypeOf TopForm() Is Frmプリント範囲)
-                    SetRange(C_商品)
-                    gFrmプリント範囲.rbn1_1.Checked = True
-                    PressKey(12)
-                End Sub,
-                Sub()
-                    WaitUntil(gFrm履歴表示.Visible)
-                    ' store 1 alone: 20 - 5 - 1 brought forward, its own transfer out only
-                    Assert.That(gdtbMain.Rows(0)("Z_KOSU"), [Is].EqualTo(14))
-                    Assert.That(gdtbMain.Select("TENPOCD <> 1").Length, [Is].EqualTo(1), "only the 前残 row has no store")
-                    Assert.That(Rows("移動").Single()("KUBNNm"), [Is].EqualTo("移動出"))
-                    gFrm履歴表示.CntFP.cntFkey_Down_Chk(1)
-                End Sub,
-                Sub() PressKey(1))
-        Finally
-            IO.File.Delete(DefinitionFile)
-        End Try
+        RunProgram(
+            Sub() gFrmプリント範囲.Controls.OfType(Of Button).Single().PerformClick(),
+            Sub()
+                Dim frm As Form = TopForm()
+                WaitUntil(TypeOf frm Is Frm店舗選択)
+                Dim clb As CheckedListBox = frm.Controls.OfType(Of CheckedListBox).Single()
+                clb.SetItemChecked(1, False)
+                clb.SetItemChecked(2, False)
+                frm.AcceptButton.PerformClick()
+            End Sub,
+            Sub()
+                WaitUntil(TypeOf TopForm() Is Frmプリント範囲)
+                SetRange(C_商品)
+                gFrmプリント範囲.rbn1_1.Checked = True
+                PressKey(12)
+            End Sub,
+            Sub()
+                WaitUntil(gFrm履歴表示.Visible)
+                ' store 1 alone: 20 - 5 - 1 brought forward, its own transfer out only
+                Assert.That(gdtbMain.Rows(0)("Z_KOSU"), [Is].EqualTo(14))
+                Assert.That(gdtbMain.Select("TENPOCD <> 1").Length, [Is].EqualTo(1), "only the 前残 row has no store")
+                Assert.That(Rows("移動").Single()("KUBNNm"), [Is].EqualTo("移動出"))
+                gFrm履歴表示.CntFP.cntFkey_Down_Chk(1)
+            End Sub,
+            Sub() PressKey(1))
     End Sub
 
 End Class

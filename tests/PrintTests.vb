@@ -1,10 +1,10 @@
 Imports System.IO
-Imports System.Threading
 Imports PdfSharp.Pdf.IO
 
 ''' <summary>The history screen's F5 表示 and F7 ＰＤＦ through mFrmRptPrint.</summary>
-<TestFixture, Apartment(ApartmentState.STA)>
+<TestFixture>
 Public Class PrintTests
+    Inherits ProgramTest
 
     Private ReadOnly mstrPdf As String = Path.Combine(Path.GetTempPath(), "MT5032テスト.PDF")
 

@@ -1,8 +1,7 @@
-Imports System.Threading
-
 ''' <summary>The product field: the name lookup on leaving it, and F11 商品検索.</summary>
-<TestFixture, Apartment(ApartmentState.STA)>
+<TestFixture>
 Public Class ProductFieldTests
+    Inherits ProgramTest
 
     Private Shared Sub LeaveProduct(ByVal strSyohn As String)
         With gFrmプリント範囲

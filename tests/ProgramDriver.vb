@@ -124,3 +124,14 @@ Public Module ProgramDriver
     End Sub
 
 End Module
+
+''' <summary>Each test starts from the default screen definition and leaves none behind.</summary>
+<Apartment(Threading.ApartmentState.STA)>
+Public MustInherit Class ProgramTest
+
+    <SetUp, TearDown>
+    Public Sub RemoveDefinition()
+        If File.Exists(DefinitionFile) Then File.Delete(DefinitionFile)
+    End Sub
+
+End Class

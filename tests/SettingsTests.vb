@@ -1,15 +1,10 @@
 Imports System.IO
 Imports System.Text
-Imports System.Threading
 
 ''' <summary>Shift+F5 設定: the definition's printer.</summary>
-<TestFixture, Apartment(ApartmentState.STA)>
+<TestFixture>
 Public Class SettingsTests
-
-    <SetUp>
-    Public Sub RemoveDefinition()
-        If File.Exists(DefinitionFile) Then File.Delete(DefinitionFile)
-    End Sub
+    Inherits ProgramTest
 
     ''' <summary>Key 17, the printer PDF chosen, then key n on the settings screen.</summary>
     Private Shared Function ChoosePdfPrinter(ByVal intKey As Integer) As Action()
@@ -50,11 +45,6 @@ Public Class SettingsTests
                   End Sub)
         RunProgram(steps.ToArray())
         Assert.That(File.ReadAllText(DefinitionFile, Encoding.GetEncoding("Shift_JIS")), Does.Not.Contain("<Xmlプリンター>PDF"))
-    End Sub
-
-    <TearDown>
-    Public Sub RemoveSavedDefinition()
-        RemoveDefinition()
     End Sub
 
 End Class

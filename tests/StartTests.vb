@@ -1,13 +1,8 @@
 Imports System.IO
-Imports System.Threading
 
-<TestFixture, Apartment(ApartmentState.STA)>
+<TestFixture>
 Public Class StartTests
-
-    <SetUp>
-    Public Sub RemoveDefinition()
-        If File.Exists(DefinitionFile) Then File.Delete(DefinitionFile)
-    End Sub
+    Inherits ProgramTest
 
     <Test>
     Public Sub Start_ShowsThePrintRangeScreenOfTheDefinition_AndF1EndsKeepingTheStaff()
