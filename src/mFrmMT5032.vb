@@ -2732,8 +2732,8 @@ Public Class mFrmMT5032
 
 	''' <summary>
 	''' Builds a compact array of the selected store codes, in pick-list order, for the summary
-	''' or the slip-detail dialog, and mintTENPO_Free_MAX holds their count. With nothing selected, the array is empty and the
-	''' count is 0, but the where flag is still set.
+	''' or the slip-detail dialog, and mintTENPO_Free_MAX holds their count. With nothing
+	''' selected, the array is empty and the count is 0, but the where flag is still set.
 	''' </summary>
 	Private Sub sub店舗_範囲_To_集計(ByVal frm集計 As Frm集計Base)
 

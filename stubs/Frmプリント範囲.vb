@@ -187,10 +187,9 @@ Public Class Frmプリント範囲
         Return 85 + CInt((intY - 85) * msngK)
     End Function
 
-    '日付項目の書式（年月は yyyy/MM）
+    '日付項目の書式
     Private Function fncFmt(ByVal i As Integer) As String
-        If gudt項目Data(i).mintNoteFlag <> 2 Then Return ""
-        Return If(i = 2, "yyyy/MM", "yyyy/MM/dd")
+        Return If(gudt項目Data(i).mintNoteFlag = 2, "yyyy/MM/dd", "")
     End Function
 
     ''' <summary>A check group (blnRadio False) or a radio group; named controls keep their initial state even when hidden.</summary>
