@@ -13,6 +13,13 @@ Public MustInherit Class clsMasterBase
         Return dtb.Rows(0)
     End Function
 
+    ''' <summary>The nm of the first row into strNm, "" when there is none; True when found.</summary>
+    Protected Function fncName(ByRef strNm As String, ByVal sql As String, ByVal ParamArray para() As Object) As Boolean
+        Dim row As DataRow = fncRow(sql, para)
+        strNm = If(row Is Nothing, "", CStr(row("nm")))
+        Return row IsNot Nothing
+    End Function
+
     Protected Function fncTable(ByVal sql As String, ByVal ParamArray para() As Object) As DataTable
         Dim dtb As New DataTable
         Using cmd As New NpgsqlCommand(sql, mcnnMate)
@@ -70,9 +77,7 @@ Public Class clsBumon
     Public mstrBumon_Name As String
 
     Public Function fncBumon_Check() As Boolean
-        Dim row As DataRow = fncRow("SELECT nm FROM bumon WHERE kaisya = @k AND cd = @c", "k", mintKaisya, "c", mintCd)
-        mstrBumon_Name = If(row Is Nothing, "", CStr(row("nm")))
-        Return row IsNot Nothing
+        Return fncName(mstrBumon_Name, "SELECT nm FROM bumon WHERE kaisya = @k AND cd = @c", "k", mintKaisya, "c", mintCd)
     End Function
 End Class
 
@@ -83,9 +88,7 @@ Public Class clsMaker
     Public mstrMaker_Name As String
 
     Public Function fncMaker_Check() As Boolean
-        Dim row As DataRow = fncRow("SELECT nm FROM maker WHERE kaisya = @k AND cd = @c", "k", mintKaisya, "c", mintCd)
-        mstrMaker_Name = If(row Is Nothing, "", CStr(row("nm")))
-        Return row IsNot Nothing
+        Return fncName(mstrMaker_Name, "SELECT nm FROM maker WHERE kaisya = @k AND cd = @c", "k", mintKaisya, "c", mintCd)
     End Function
 End Class
 
@@ -96,9 +99,7 @@ Public Class clsKmf
     Public mstrKmf_Name As String
 
     Public Function fncKmf_Check() As Boolean
-        Dim row As DataRow = fncRow("SELECT nm FROM kmf WHERE kaisya = @k AND cd = @c", "k", mintKaisya, "c", mlngCd)
-        mstrKmf_Name = If(row Is Nothing, "", CStr(row("nm")))
-        Return row IsNot Nothing
+        Return fncName(mstrKmf_Name, "SELECT nm FROM kmf WHERE kaisya = @k AND cd = @c", "k", mintKaisya, "c", mlngCd)
     End Function
 End Class
 
@@ -110,10 +111,8 @@ Public Class clsHinban
     Public mstrHINBAN_NM As String
 
     Public Function Fnc品番_Check() As Boolean
-        Dim row As DataRow = fncRow("SELECT nm FROM hinban WHERE kaisya = @k AND maker = @m AND hinban = @h",
-                                    "k", mintKAISYA, "m", mintMAKER, "h", If(mstrHINBAN, ""))
-        mstrHINBAN_NM = If(row Is Nothing, "", CStr(row("nm")))
-        Return row IsNot Nothing
+        Return fncName(mstrHINBAN_NM, "SELECT nm FROM hinban WHERE kaisya = @k AND maker = @m AND hinban = @h",
+                       "k", mintKAISYA, "m", mintMAKER, "h", If(mstrHINBAN, ""))
     End Function
 End Class
 
@@ -144,10 +143,8 @@ Public Class clsSname
     End Function
 
     Public Function fncSname_Check() As Boolean
-        Dim row As DataRow = fncRow("SELECT nm FROM sname WHERE kaisya = @k AND main = @m AND sub = @s",
-                                    "k", mintKaisya, "m", mintMain, "s", mlngSub)
-        mstrSname_Name = If(row Is Nothing, "", CStr(row("nm")))
-        Return row IsNot Nothing
+        Return fncName(mstrSname_Name, "SELECT nm FROM sname WHERE kaisya = @k AND main = @m AND sub = @s",
+                       "k", mintKaisya, "m", mintMain, "s", mlngSub)
     End Function
 End Class
 
