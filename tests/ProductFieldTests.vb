@@ -35,6 +35,13 @@ Public Class ProductFieldTests
             Sub() PressKey(1))
     End Sub
 
+    ''' <summary>The list of the search screen, once it is up.</summary>
+    Private Shared Function SearchList() As DataGridView
+        Dim frm As Form = TopForm()
+        WaitUntil(TypeOf frm Is frmSYOHN_get.mFrmSYOHN_Get)
+        Return frm.Controls.OfType(Of DataGridView).Single()
+    End Function
+
     <Test>
     Public Sub F11PicksAProductIntoTheField_AndEscapeLeavesItAsItWas()
         RunProgram(
@@ -43,9 +50,7 @@ Public Class ProductFieldTests
                 PressKey(11)
             End Sub,
             Sub()
-                Dim frm As Form = TopForm()
-                WaitUntil(TypeOf frm Is frmSYOHN_get.mFrmSYOHN_Get)
-                Dim dgv As DataGridView = frm.Controls.OfType(Of DataGridView).Single()
+                Dim dgv As DataGridView = SearchList()
                 Assert.That(dgv.Rows.Count, [Is].EqualTo(3))
                 dgv.CurrentCell = dgv.Rows(2).Cells(0)
                 SendKey(dgv, Keys.Enter)
@@ -57,9 +62,7 @@ Public Class ProductFieldTests
                 PressKey(11)
             End Sub,
             Sub()
-                Dim frm As Form = TopForm()
-                WaitUntil(TypeOf frm Is frmSYOHN_get.mFrmSYOHN_Get)
-                Dim dgv As DataGridView = frm.Controls.OfType(Of DataGridView).Single()
+                Dim dgv As DataGridView = SearchList()
                 dgv.CurrentCell = dgv.Rows(0).Cells(0)
                 SendKey(dgv, Keys.Escape)
             End Sub,
