@@ -37,21 +37,8 @@ Public Class FrmMT5032_設定
 
     Private Sub FrmMT5032_設定_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
 
-        ' ヘッダーは範囲画面と同じ
-        CntHP.mcntHP_Init()
-        For i As Integer = 0 To 11
-            CntHP.mcntHP_NAME(i) = gFrmプリント範囲.CntHP.mcntHP_NAME(i)
-        Next
-        CntHP.mcntHP_Disp()
-
-        ' ファンクションキー
-        CntFP.mcntFP_Init()
-        CntFP.mcntFPintF_FUNC(0) = True
-        CntFP.mcntFPintF_FUNC(1) = True
-        CntFP.mcntFPstrL_NAME(1) = "F1"
-        CntFP.mcntFPstrB_NAME(1) = "戻る"
-        CntFP.mcntFPcolBColor(1) = Color.LightCoral
-        CntFP.mcntFPcolFColor(1) = Color.Black
+        ' ヘッダーは範囲画面と同じ、F1 戻る
+        sub子画面パネル_Init(CntHP, CntFP)
 
         CntFP.mcntFPintF_FUNC(12) = True
         CntFP.mcntFPstrL_NAME(12) = "F12"

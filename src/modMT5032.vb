@@ -95,6 +95,23 @@ Module modMT5032
     Public gcolBＣＳＶ As Color = Color.Plum
     Public gcolFＣＳＶ As Color = Color.Black
 
+    ''' <summary>The panels of a screen opened from the history or print-range screen: the print-range header and F1 戻る.</summary>
+    Public Sub sub子画面パネル_Init(ByVal CntHP As cntHaedPanel86.cntHeadPanel86, ByVal CntFP As cntFkeyPanel86.cntFkeyPanel86)
+        CntHP.mcntHP_Init()
+        For i As Integer = 0 To 11
+            CntHP.mcntHP_NAME(i) = gFrmプリント範囲.CntHP.mcntHP_NAME(i)
+        Next
+        CntHP.mcntHP_Disp()
+
+        CntFP.mcntFP_Init()
+        CntFP.mcntFPintF_FUNC(0) = True
+        CntFP.mcntFPintF_FUNC(1) = True
+        CntFP.mcntFPstrL_NAME(1) = "F1"
+        CntFP.mcntFPstrB_NAME(1) = "戻る"
+        CntFP.mcntFPcolBColor(1) = Color.LightCoral
+        CntFP.mcntFPcolFColor(1) = Color.Black
+    End Sub
+
     ''' <summary>The product's 品番, colour name and size name as one line of text.</summary>
     Public Function FncHINCOSI_GET(ByVal intTenpo As Integer, ByVal lngSyohn As Long) As String
         Dim strText As String = ""
