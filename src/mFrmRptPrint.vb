@@ -52,14 +52,14 @@ Public Class mFrmRptPrint
         mintPageMax = Math.Max(1, Math.Ceiling(gdtbMain.Rows.Count / C_頁行数))
         If Len(gstrPrinterNm) > 0 Then pdcRpt.PrinterSettings.PrinterName = gstrPrinterNm
 
-        ' 即印字・ＰＤＦは画面を出さずに終わる
+        ' 即印字・ＰＤＦは画面を出さずに ShowDialog を終える (ウィンドウマネージャーの下では Load 中の Close では終わらない)
         Select Case gintPrintType
             Case 2
                 sub印刷()
-                Me.Close()
+                Me.DialogResult = DialogResult.OK
             Case 3
                 subPDF_Out()
-                Me.Close()
+                Me.DialogResult = DialogResult.OK
         End Select
 
     End Sub

@@ -77,7 +77,8 @@ Public MustInherit Class Frm集計Base
 
     Private Sub btn中止_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btn中止.Click
         gblnCancel = True
-        Close()
+        ' Ends ShowDialog even while the window is still being shown (Close does not, under a window manager)
+        DialogResult = DialogResult.Cancel
     End Sub
 
     ''' <summary>

@@ -1,7 +1,7 @@
 Imports System.IO
 Imports PdfSharp.Pdf.IO
 
-''' <summary>The history screen's F5 表示 and F7 ＰＤＦ through mFrmRptPrint.</summary>
+''' <summary>The history screen's F5 表示, F6 即印字 and F7 ＰＤＦ through mFrmRptPrint.</summary>
 <TestFixture>
 Public Class PrintTests
     Inherits ProgramTest
@@ -57,6 +57,24 @@ Public Class PrintTests
         Assert.That(intRows, [Is].GreaterThan(mFrmRptPrint.C_頁行数))
         Assert.That(PdfReader.Open(mstrPdf, PdfDocumentOpenMode.Import).PageCount,
                     [Is].EqualTo(Math.Ceiling(intRows / mFrmRptPrint.C_頁行数)))
+    End Sub
+
+    <Test>
+    Public Sub F6PrintsTheListOnThePrinterAndGoesBackWithMessage25()
+        ' The printer stand-in (cups-pdf) writes each job into ~/PDF.
+        Dim strDir As String = Path.Combine(Environment.GetEnvironmentVariable("HOME"), "PDF")
+        Directory.CreateDirectory(strDir)
+        Dim intJobs As Integer = Directory.GetFiles(strDir).Length
+        RunProgram(OnHistory(6,
+            Sub()
+                WaitUntil(TypeOf TopForm() Is FrmMT5032_履歴表示)
+                Assert.That(gFrm履歴表示.CntFP.mcntFPstrMsg, [Is].EqualTo("印刷が終了しました。"))
+            End Sub))
+        For i As Integer = 1 To 60
+            If Directory.GetFiles(strDir).Length > intJobs Then Exit For
+            Threading.Thread.Sleep(500)
+        Next
+        Assert.That(Directory.GetFiles(strDir).Length, [Is].EqualTo(intJobs + 1), "one job printed")
     End Sub
 
     <Test>
