@@ -56,6 +56,7 @@ Public Class Frmプリント範囲
     Private mtxt(23, 1) As NnsTextBox.NnsTextBox
     Private mlblNm(23, 1) As Label
     Private msngK As Single = 1
+    Private mstrEnter As String    '入った時の値
     Private mintKaisya As Integer
 
     Public Sub New()
@@ -151,6 +152,7 @@ Public Class Frmプリント範囲
                     .Visible = True
                     AddHandler .Enter, AddressOf txt_Enter
                     AddHandler .Leave, AddressOf txt_Leave
+                    AddHandler .KeyPress, AddressOf txt_KeyPress
                     AddHandler .TextChanged, AddressOf txt_TextChanged
                     x = .Right + 4
                 End With
@@ -238,14 +240,24 @@ Public Class Frmプリント範囲
 
     Private Sub txt_Enter(ByVal sender As Object, ByVal e As EventArgs)
         sender.SelectAll()
+        mstrEnter = sender.Text
         CntFP.mcntFPstrMsg = gudt項目Data((sender.Tag + 1) \ 2).mstrMemo1.Trim
         CntFP.cntsubFP_Disp(5)
         RaiseEvent Frmプリント範囲_Got(sender.Tag)
     End Sub
 
     Private Sub txt_Leave(ByVal sender As Object, ByVal e As EventArgs)
+        '必須項目（名称に "*"）は空のままにしない
+        If sender.Text = "" And InStr(gudt項目Data((sender.Tag + 1) \ 2).mstrName, "*") > 0 Then sender.Text = mstrEnter
         If sender.Tag <= 2 And Not mblnChk_Cancel Then sub店舗名()
         RaiseEvent Frmプリント範囲_Lost(sender.Tag)
+    End Sub
+
+    '数値項目は数字のみ、日付項目は数字と "/"、品番は自由入力
+    Private Sub txt_KeyPress(ByVal sender As Object, ByVal e As KeyPressEventArgs)
+        Dim i As Integer = (sender.Tag + 1) \ 2
+        If i = 16 Or Char.IsControl(e.KeyChar) Then Exit Sub
+        e.Handled = Not e.KeyChar Like If(fncFmt(i) = "", "[0-9]", "[0-9/]")
     End Sub
 
     Private Sub txt_TextChanged(ByVal sender As Object, ByVal e As EventArgs)

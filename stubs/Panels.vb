@@ -40,6 +40,7 @@ Namespace cntFkeyPanel86
             Array.Clear(mcntFPcolBColor, 0, 25)
             Array.Clear(mcntFPcolFColor, 0, 25)
             mcntFPstrMsg = ""
+            mlblMsg.Text = ""
         End Sub
 
         ''' <summary>1 the keys, 5 the message line, 6 the progress bar; painted at once.</summary>
