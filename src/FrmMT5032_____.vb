@@ -102,6 +102,7 @@ Public Class FrmMT5032_履歴表示
                 gintPrintType = 1
 
                 wGFrmPrint.ShowDialog()
+                wGFrmPrint.Dispose()
                 wGFrmPrint = Nothing
             Case C_F即印刷
 
@@ -176,7 +177,7 @@ Public Class FrmMT5032_履歴表示
 
             .mstrCSV_Write_Name = Replace(Replace(gHeaderTitle, "　", ""), " ", "") & "_" & gstrPGMID & ".PDF"
 
-            .mstrCSV_Write_Filter = "PDFファイル(-.pdf)|-.PDF"
+            .mstrCSV_Write_Filter = "PDFファイル(*.pdf)|*.PDF"
 
             .mstrCSV_Write_Filter_Chk = ".PDF"
 

@@ -2286,6 +2286,7 @@ Public Class mFrmMT5032
 
 					frmTEISEI.ShowDialog()
 
+					frmTEISEI.Dispose()
 					frmTEISEI = Nothing
 
 					.CntFP.cntsubFP_Disp(1)
@@ -2323,8 +2324,8 @@ Public Class mFrmMT5032
 	End Sub
 
 	''' <summary>
-	''' Rejects the run when the dialog reports an input error or the product code is 0. Check and
-	''' radio states are copied into the global flags only when the run is accepted.
+	''' Rejects the run when the dialog reports an input error or the product code is empty or 0.
+	''' Check and radio states are copied into the global flags only when the run is accepted.
 	''' </summary>
 	Private Function fnc実行条件チェック() As Boolean
 
@@ -2345,7 +2346,7 @@ Public Class mFrmMT5032
 				.CntFP.cntsubFP_Disp(5)
 				blnFlag = False
 
-			ElseIf CLng(.txt商品From.Text) = 0 Then
+			ElseIf Val(.txt商品From.Text) = 0 Then
 				'条件ミス
 				With gobjCommDB
 					If .FncGET_MSG(110, 80) = True Then
@@ -2424,6 +2425,7 @@ Public Class mFrmMT5032
 
 		End With
 
+		frmSyohnGet.Dispose()
 		frmSyohnGet = Nothing
 
 
@@ -2515,7 +2517,7 @@ Public Class mFrmMT5032
 					End If
 				End If
 			End If
-			If gudt項目Data(7).mintFlag = 1 Then
+			If gudt項目Data(7).mintFlag <> 0 Then
 				If (gudt項目Data(7).mintFlag = 10) Or (gudt項目Data(7).mintFlag = 11) Then
 					sub仕入先_範囲_To_集計()
 				Else
@@ -2535,7 +2537,7 @@ Public Class mFrmMT5032
 				End If
 			End If
 
-			If gudt項目Data(8).mintFlag = 1 Then
+			If gudt項目Data(8).mintFlag <> 0 Then
 				If (gudt項目Data(8).mintFlag = 10) Or (gudt項目Data(8).mintFlag = 11) Then
 					subメーカー_範囲_To_集計()
 				Else
@@ -2708,7 +2710,7 @@ Public Class mFrmMT5032
 				End If
 			End If
 
-			If gudt項目Data(19).mintFlag = 1 Then
+			If gudt項目Data(19).mintFlag <> 0 Then
 				If (gudt項目Data(19).mintFlag = 10) Or (gudt項目Data(19).mintFlag = 11) Then
 					sub季節_範囲_To_集計()
 				Else
