@@ -125,9 +125,9 @@ Public Class Frmプリント範囲
             Dim x As Integer = udt.mintPosX
             Controls.Add(New Label With {.Text = Replace(udt.mstrName, "*", " ").Trim, .AutoSize = True, .Location = New Point(24, y + 3)})
 
-            '店舗・部門の選択リスト
-            If (i = 1 Or i = 6) And (udt.mintFlag = 10 Or udt.mintFlag = 11) Then
-                Dim frm As Frm選択 = If(i = 1, CType(gFrm店舗選択, Frm選択), gFrm部門選択)
+            '店舗・部門・メーカーの選択リスト
+            If (i = 1 Or i = 6 Or i = 8) And (udt.mintFlag = 10 Or udt.mintFlag = 11) Then
+                Dim frm As Frm選択 = If(i = 1, CType(gFrm店舗選択, Frm選択), If(i = 6, CType(gFrm部門選択, Frm選択), gFrmメーカー選択))
                 frm.sub読込(mcnnMate, mintKaisya)
                 Dim lbl As New Label With {.Text = frm.fnc選択名(), .AutoSize = True, .Location = New Point(x + 84, y + 3)}
                 Dim btn As New Button With {.Text = "選択...", .Location = New Point(x, y), .Size = New Size(80, 23), .TabIndex = udt.mintIndex * 2}
@@ -422,9 +422,16 @@ Public Class Frm仕入選択
     Public mudtSiire_SET() As udt選択Data
 End Class
 Public Class Frmメーカー選択
-    Inherits Form
+    Inherits Frm選択
     Public mintmaker_Max As Integer
     Public mudtmaker_SET() As udt選択Data
+    Public Sub New()
+        MyBase.New("maker", "メーカー選択")
+    End Sub
+    Protected Overrides Sub subSet(ByVal udt() As udt選択Data)
+        mintmaker_Max = udt.Length
+        mudtmaker_SET = udt
+    End Sub
 End Class
 Public Class Frm季節選択
     Inherits Form

@@ -8,9 +8,9 @@ Public MustInherit Class Frm集計Base
     Public gPara基本(30) As udtPara基本
     Public gblnCancel As Boolean
     Public gstrHINBANFrom, gstrHINBANTo As String
-    Public mblnTenpoFree, mblnBumonFree As Boolean
-    Public mudtTENPO_SET(), mudtBUMON_SET() As Integer
-    Public mintTENPO_Free_MAX, mintBUMON_Free_MAX As Integer
+    Public mblnTenpoFree, mblnBumonFree, mblnMakerFree As Boolean
+    Public mudtTENPO_SET(), mudtBUMON_SET(), mudtMAKER_SET() As Integer
+    Public mintTENPO_Free_MAX, mintBUMON_Free_MAX, mintMAKER_Free_MAX As Integer
     Protected mdtbOut As New DataTable
     Private pbr As New ProgressBar With {.Maximum = 2, .Bounds = New Rectangle(10, 35, 180, 20)}
     Private lbl As New Label With {.Bounds = New Rectangle(10, 10, 270, 20)}
@@ -36,6 +36,7 @@ Public MustInherit Class Frm集計Base
         Next
         mblnTenpoFree = False
         mblnBumonFree = False
+        mblnMakerFree = False
         mudtTENPO_SET = New Integer() {}
         mudtBUMON_SET = New Integer() {}
         mintTENPO_Free_MAX = 0
@@ -94,7 +95,7 @@ Public MustInherit Class Frm集計Base
 
         For i As Integer = 0 To 6
             With gPara基本(intSlot(i))
-                If .blnWhereFlag And (blnDate Or i <> 0) And Not (i = 1 And mblnTenpoFree) And Not (i = 3 And mblnBumonFree) Then
+                If .blnWhereFlag And (blnDate Or i <> 0) And Not (i = 1 And mblnTenpoFree) And Not (i = 3 And mblnBumonFree) And Not (i = 4 And mblnMakerFree) Then
                     strAnd = " AND " & strCol(i) & " BETWEEN @f" & i & " AND @t" & i
                     If i < 3 Then strWhere &= strAnd Else strM &= strAnd
                     cmd.Parameters.AddWithValue("f" & i, .lngFrom)
@@ -109,6 +110,10 @@ Public MustInherit Class Frm集計Base
         If mblnBumonFree Then
             strM &= " AND m.bumon = ANY(@bs)"
             cmd.Parameters.AddWithValue("bs", mudtBUMON_SET.Take(mintBUMON_Free_MAX).ToArray())
+        End If
+        If mblnMakerFree Then
+            strM &= " AND m.maker = ANY(@ms)"
+            cmd.Parameters.AddWithValue("ms", mudtMAKER_SET.Take(mintMAKER_Free_MAX).Select(Function(n) CLng(n)).ToArray())
         End If
         If gPara基本(26).blnWhereFlag Then
             strM &= " AND m.hinban BETWEEN @h1 AND @h2"
@@ -126,9 +131,9 @@ Public Class Frm集計明細
     Public gintDataTableNo, gintTanaDate As Integer
     Public gPara取得(60) As udtPara取得
     Public gPara明細(2) As udtPara取得
-    Public mblnSiireFree, mblnMakerFree, mblnKisetuFree As Boolean
-    Public mudtSIIRE_SET(), mudtMAKER_SET(), mudtKISETU_SET() As Integer
-    Public mintSIIRE_Free_MAX, mintMAKER_Free_MAX, mintKISETU_Free_MAX As Integer
+    Public mblnSiireFree, mblnKisetuFree As Boolean
+    Public mudtSIIRE_SET(), mudtKISETU_SET() As Integer
+    Public mintSIIRE_Free_MAX, mintKISETU_Free_MAX As Integer
 
     Public ReadOnly Property gudtOutTable_1 As DataTable
         Get
