@@ -140,8 +140,8 @@ Public Class FrmMT5032_履歴表示
                 ' ＰＤＦ書き出し
                 rtn = subPDFFile_Out()
 
-                ' The print dialog opens only when the write status is 0. Any other status skips
-                ' it, and message 29 is still shown below.
+                ' The print dialog, and message 29 below, follow only when the write status is 0. Any
+                ' other status leaves its message on the gFrmプリント範囲 panel.
                 If rtn = 0 Then
                     ' プリントパラメータ用アドレス設定
                     gintPrintType = 3
@@ -152,7 +152,7 @@ Public Class FrmMT5032_履歴表示
 
                 ' メッセージ抽出・表示
                 With gobjCommDB
-                    If .FncGET_MSG(29, 29) = True Then CntFP.mcntFPstrMsg = .mstrMsg_1
+                    If rtn = 0 AndAlso .FncGET_MSG(29, 29) = True Then CntFP.mcntFPstrMsg = .mstrMsg_1
                 End With
 
                 CntFP.cntsubFP_Disp(5)

@@ -86,6 +86,7 @@ Public Class PrintTests
             Sub()
                 WaitUntil(TypeOf TopForm() Is FrmMT5032_履歴表示)
                 Assert.That(gFrmプリント範囲.CntFP.mcntFPstrMsg, [Is].EqualTo("ファイルの書き出しを取り消しました。"))
+                Assert.That(gFrm履歴表示.CntFP.mcntFPstrMsg, [Is].Not.EqualTo("ＰＤＦファイルの書き出しが終了しました。"))
             End Sub))
         Assert.That(File.Exists(mstrPdf), [Is].False)
     End Sub
