@@ -52,7 +52,7 @@ Partial Class FrmMT5032_履歴表示
         Me.在庫 = New System.Windows.Forms.DataGridViewTextBoxColumn
         Me.備考 = New System.Windows.Forms.DataGridViewTextBoxColumn
         Me.JANNM = New System.Windows.Forms.DataGridViewTextBoxColumn
-        Me.Column2 = New System.Windows.Forms.DataGridViewTextBoxColumn
+        Me.TENPOCD = New System.Windows.Forms.DataGridViewTextBoxColumn
         Me.lblHTENPO = New System.Windows.Forms.Label
         Me.lblTenpoF = New System.Windows.Forms.Label
         Me.lblTenpoFNm = New System.Windows.Forms.Label
@@ -61,7 +61,7 @@ Partial Class FrmMT5032_履歴表示
         Me.lblTenpoK = New System.Windows.Forms.Label
         Me.lblHDate = New System.Windows.Forms.Label
         Me.lblDateF = New System.Windows.Forms.Label
-        Me.Label2 = New System.Windows.Forms.Label
+        Me.lblDateK = New System.Windows.Forms.Label
         Me.lblDateT = New System.Windows.Forms.Label
         Me.lblBumonNm = New System.Windows.Forms.Label
         Me.lblBumon = New System.Windows.Forms.Label
@@ -109,7 +109,7 @@ Partial Class FrmMT5032_履歴表示
         DataGridViewCellStyle14.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
         Me.dgvRireki.ColumnHeadersDefaultCellStyle = DataGridViewCellStyle14
         Me.dgvRireki.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.DisableResizing
-        Me.dgvRireki.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.日付, Me.区分, Me.KUBN, Me.伝票, Me.店舗, Me.ＪＡＮ, Me.カラー, Me.サイズ, Me.仕入, Me.移動, Me.売上, Me.ロス, Me.在庫, Me.備考, Me.JANNM, Me.Column2})
+        Me.dgvRireki.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.日付, Me.区分, Me.KUBN, Me.伝票, Me.店舗, Me.ＪＡＮ, Me.カラー, Me.サイズ, Me.仕入, Me.移動, Me.売上, Me.ロス, Me.在庫, Me.備考, Me.JANNM, Me.TENPOCD})
         Me.dgvRireki.Location = New System.Drawing.Point(0, 148)
         Me.dgvRireki.MultiSelect = False
         Me.dgvRireki.Name = "dgvRireki"
@@ -282,13 +282,13 @@ Partial Class FrmMT5032_履歴表示
         Me.JANNM.ReadOnly = True
         Me.JANNM.Visible = False
         '
-        'Column2
+        'TENPOCD
         '
-        Me.Column2.DataPropertyName = "TENPOCD"
-        Me.Column2.HeaderText = "Column2"
-        Me.Column2.Name = "Column2"
-        Me.Column2.ReadOnly = True
-        Me.Column2.Visible = False
+        Me.TENPOCD.DataPropertyName = "TENPOCD"
+        Me.TENPOCD.HeaderText = "Column2"
+        Me.TENPOCD.Name = "TENPOCD"
+        Me.TENPOCD.ReadOnly = True
+        Me.TENPOCD.Visible = False
         '
         'lblHTENPO
         '
@@ -373,15 +373,15 @@ Partial Class FrmMT5032_履歴表示
         Me.lblDateF.Text = "2007/11/01"
         Me.lblDateF.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
-        'Label2
+        'lblDateK
         '
-        Me.Label2.BackColor = System.Drawing.Color.Transparent
-        Me.Label2.Location = New System.Drawing.Point(584, 86)
-        Me.Label2.Name = "Label2"
-        Me.Label2.Size = New System.Drawing.Size(20, 18)
-        Me.Label2.TabIndex = 11
-        Me.Label2.Text = "～"
-        Me.Label2.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        Me.lblDateK.BackColor = System.Drawing.Color.Transparent
+        Me.lblDateK.Location = New System.Drawing.Point(584, 86)
+        Me.lblDateK.Name = "lblDateK"
+        Me.lblDateK.Size = New System.Drawing.Size(20, 18)
+        Me.lblDateK.TabIndex = 11
+        Me.lblDateK.Text = "～"
+        Me.lblDateK.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
         'lblDateT
         '
@@ -552,7 +552,7 @@ Partial Class FrmMT5032_履歴表示
         Me.Controls.Add(Me.lblBumon)
         Me.Controls.Add(Me.lblHBumon)
         Me.Controls.Add(Me.lblDateT)
-        Me.Controls.Add(Me.Label2)
+        Me.Controls.Add(Me.lblDateK)
         Me.Controls.Add(Me.lblDateF)
         Me.Controls.Add(Me.lblHDate)
         Me.Controls.Add(Me.lblTenpoK)
@@ -584,7 +584,7 @@ Partial Class FrmMT5032_履歴表示
     Friend WithEvents lblTenpoK As System.Windows.Forms.Label
     Friend WithEvents lblHDate As System.Windows.Forms.Label
     Friend WithEvents lblDateF As System.Windows.Forms.Label
-    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents lblDateK As System.Windows.Forms.Label
     Friend WithEvents lblDateT As System.Windows.Forms.Label
     Friend WithEvents lblBumonNm As System.Windows.Forms.Label
     Friend WithEvents lblBumon As System.Windows.Forms.Label
@@ -607,7 +607,7 @@ Partial Class FrmMT5032_履歴表示
     Friend WithEvents 在庫 As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents 備考 As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents JANNM As System.Windows.Forms.DataGridViewTextBoxColumn
-    Friend WithEvents Column2 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents TENPOCD As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents lblHINCOSI As System.Windows.Forms.Label
     Friend WithEvents lblMakerNM As System.Windows.Forms.Label
     Friend WithEvents lblMaker As System.Windows.Forms.Label

@@ -73,7 +73,7 @@ Public Class FrmMT5032_履歴表示
 
     End Sub
 
-    Private Sub FrmMT5032_設定_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
+    Private Sub FrmMT5032_履歴表示_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
 
         If e.KeyCode >= System.Windows.Forms.Keys.F1 And e.KeyCode <= System.Windows.Forms.Keys.F12 Then
             ' Keys.F1 to Keys.F12 are consecutive values, so this gives key numbers 1 to 12; for
