@@ -1554,7 +1554,7 @@ Public Class mFrmMT5032
 		Dim blnFlag As Boolean
 
 
-		Dim intTenpoForm As Integer
+		Dim intTenpoFrom As Integer
 		Dim intTenpoTo As Integer
 
 		If gFrmプリント範囲 Is Nothing Then
@@ -1564,7 +1564,7 @@ Public Class mFrmMT5032
 
 		With gFrmプリント範囲
 
-			intTenpoForm = CInt(.txt店舗From.Text)
+			intTenpoFrom = CInt(.txt店舗From.Text)
 
 			If gintIni処理店舗 = 99999 Then
 				intTenpoTo = CInt(.txt店舗To.Text)
@@ -1594,8 +1594,8 @@ Public Class mFrmMT5032
 									.mudtSYOHN(0).mintKAISYA = gintIni会社
 									' A single store looks up that store's product record, and a
 									' range uses store 0.
-									If intTenpoForm = intTenpoTo Then
-										.mudtSYOHN(0).mintTENPO = intTenpoForm
+									If intTenpoFrom = intTenpoTo Then
+										.mudtSYOHN(0).mintTENPO = intTenpoFrom
 									Else
 										.mudtSYOHN(0).mintTENPO = 0
 									End If
