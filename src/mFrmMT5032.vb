@@ -1084,8 +1084,8 @@ Public Class mFrmMT5032
 						.gblnFrmDisp = True
 
 						.gPara基本(1).blnWhereFlag = True       '年月日
-						.gPara基本(1).lngFrom = CInt(intDateFrom)
-						.gPara基本(1).lngTo = CInt(intDateTo)
+						.gPara基本(1).lngFrom = intDateFrom
+						.gPara基本(1).lngTo = intDateTo
 
 						.gPara基本(3).blnWhereFlag = True       '店舗
 						.gPara基本(3).lngFrom = intTENPOFrom
@@ -1202,8 +1202,8 @@ Public Class mFrmMT5032
 							.gblnFrmDisp = True
 
 							.gPara基本(1).blnWhereFlag = True       '年月日
-							.gPara基本(1).lngFrom = CInt(intDateFrom)
-							.gPara基本(1).lngTo = CInt(intDateTo)
+							.gPara基本(1).lngFrom = intDateFrom
+							.gPara基本(1).lngTo = intDateTo
 
 							.gPara基本(3).blnWhereFlag = True       '店舗
 							.gPara基本(3).lngFrom = intTENPOFrom
@@ -1781,8 +1781,6 @@ Public Class mFrmMT5032
 #Region "店舗ＣＤ－＞店舗略名"
 	Private Sub subGetTenpoNM()
 
-		Dim strWHERE As String = ""
-
 		Dim dcCol_店舗CD(0) As DataColumn
 
 		'Columnsを設定
@@ -1821,8 +1819,6 @@ Public Class mFrmMT5032
 
 #Region "仕入先ＣＤ－＞仕入先略名"
 	Private Sub subGetSiireNM()
-
-		Dim strWHERE As String = ""
 
 		Dim dcCol_仕入先CD(0) As DataColumn
 
@@ -1977,7 +1973,6 @@ Public Class mFrmMT5032
 
 					For intForCount = 0 To row - 1
 
-						row_After = .gudtOutTable_1.Rows(intForCount)
 						subRowData_Syori(6, .gudtOutTable_1.Rows(intForCount))
 
 					Next
@@ -2258,7 +2253,6 @@ Public Class mFrmMT5032
 	''' </summary>
 	Private Sub gFrmプリント範囲_Out(ByVal e As Integer)   ' E = ボタンの数値
 
-		Dim frmPrint As New MT5032.mFrmRptPrint
 		Dim frmTEISEI As FrmMT5032_設定
 
 		With gFrmプリント範囲
